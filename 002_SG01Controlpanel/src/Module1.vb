@@ -9,7 +9,7 @@ Module Module1
     Public Declare Function READSN Lib "SG01ALL.dll" Alias "#100" (ByVal devicenumber As Integer) As Integer
     Public Declare Function outputONOFF Lib "SG01ALL.dll" Alias "#201" (ByVal devicenumber As Integer, ByVal onoff As Boolean) As Integer
     Public Declare Function INITSG Lib "SG01ALL.dll" Alias "#103" (ByVal devicenumber As Integer) As Integer
-    Public Declare Function GetDeviceNumber Lib "SG01ALL.dll" Alias "#200" (ByRef sn As String) As Integer
+    Public Declare Function GetDeviceNumber Lib "SG01ALL.dll" Alias "#200" (ByVal sn As String) As Integer
     Public Declare Unicode Function writefreq Lib "SG01ALL.dll" Alias "#202" (ByVal devicenumber As Integer, ByVal freq As Integer) As Integer
     Public Declare Function writepwr Lib "SG01ALL.dll" Alias "#203" (ByVal devicenumber As Integer, ByVal pwr As Double) As Integer
     Public Declare Function Store_freq_pwr Lib "SG01ALL.dll" Alias "#204" (ByVal devicenumber As Integer) As Integer
