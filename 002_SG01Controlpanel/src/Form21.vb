@@ -206,8 +206,8 @@ Public Class Form21
             delaytime = TextBox5.Text
         End If
 
-        levelstart = TextBox8.Text
-        levelend = TextBox7.Text
+        levelstart = TextBox8.Text - If(dbuv, 107, 0)
+        levelend = TextBox7.Text - If(dbuv, 107, 0)
 
         Dim i As Integer
         Dim maxstep As Integer

@@ -13,7 +13,7 @@ Public Class Form31
     Private levelend As Double
     Private levelstep As Double
     ''' <summary>
-    ''' Only the display and the scroll handlers change with this flag.
+    ''' Set while the level boxes show dBuV; the levels are written in dBm.
     ''' </summary>
     Private dbuv As Boolean
 
@@ -192,8 +192,8 @@ Public Class Form31
         Else
             TextBox5.Text = (Int(TextBox5.Text))
             delaytime = TextBox5.Text
-            levelstart = TextBox8.Text
-            levelend = TextBox7.Text
+            levelstart = TextBox8.Text - If(dbuv, 107, 0)
+            levelend = TextBox7.Text - If(dbuv, 107, 0)
         End If
         Dim i As Integer
         Dim maxrecord As Integer = Math.Abs(Int((levelend - levelstart) / levelstep)) + 1

@@ -186,8 +186,8 @@ Public Class Form41
         Dim i As Integer
         Dim stepcount As Integer
 
-        levelstart = TextBox8.Text
-        levelend = TextBox7.Text
+        levelstart = TextBox8.Text - If(dbuv, 107, 0)
+        levelend = TextBox7.Text - If(dbuv, 107, 0)
         stepcount = Math.Abs(Int((levelend - levelstart) / levelstep)) + 1
 
         proc = writepwr(Form1.devicenumber(2), levelstart)
@@ -228,7 +228,7 @@ Public Class Form41
             levelend = TextBox7.Text
         Else
             TextBox7.Text = (-1 * VScrollBar2.Value) / 2 + 107
-            levelend = TextBox8.Text - 107
+            levelend = TextBox7.Text - 107
         End If
     End Sub
 

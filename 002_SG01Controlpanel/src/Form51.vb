@@ -227,9 +227,9 @@ Public Class Form51
             delaytime = CInt(TextBox5.Text)
         End If
 
-        ' The sweep reads the levels from the boxes, not from the fields the scroll bars set.
-        levelstart = CDbl(TextBox8.Text)
-        levelend = CDbl(TextBox7.Text)
+        ' The sweep reads the levels from the boxes, back in dBm when they show dBuV.
+        levelstart = CDbl(TextBox8.Text) - If(dbuv, 107, 0)
+        levelend = CDbl(TextBox7.Text) - If(dbuv, 107, 0)
 
         cont = Math.Abs(Int((levelend - levelstart) / levelstep)) + 1
 
