@@ -77,8 +77,8 @@ Public Class Form31
                 TextBox1.Text = (40000)
             ElseIf CInt(TextBox1.Text) > 39999 And CInt(TextBox1.Text) < 3200001 Then
                 TextBox1.Text = Int(TextBox1.Text)
-                freqstart = TextBox1.Text
             End If
+            freqstart = TextBox1.Text
         End If
         If Not IsNumeric(TextBox2.Text) Then
             MsgBox("The frequency input is invalid!", MsgBoxStyle.OkOnly, "QUAVOVO ELECTRONICS CORP - SG01")
@@ -91,8 +91,8 @@ Public Class Form31
                 TextBox2.Text = (40000)
             ElseIf CInt(TextBox2.Text) > 39999 And CInt(TextBox2.Text) < 3200001 Then
                 TextBox2.Text = Int(TextBox2.Text)
-                freqend = TextBox2.Text
             End If
+            freqend = TextBox2.Text
         End If
         If Not IsNumeric(TextBox3.Text) Then
             MsgBox("The step input is invalid!", MsgBoxStyle.OkOnly, "QUAVOVO ELECTRONICS CORP - SG01")

@@ -63,8 +63,8 @@ Public Class Form41
             TextBox1.Text = 40000
         ElseIf CInt(TextBox1.Text) > 39999 And CInt(TextBox1.Text) < 3200001 Then
             TextBox1.Text = TextBox1.Text
-            freqstart = TextBox1.Text
         End If
+        freqstart = TextBox1.Text
 
         If IsNumeric(TextBox2.Text) = False Then
             MsgBox("The frequency input is invalid!", , "QUAVOVO ELECTRONICS CORP - SG01")
@@ -76,8 +76,8 @@ Public Class Form41
             TextBox2.Text = 40000
         ElseIf CInt(TextBox2.Text) > 39999 And CInt(TextBox2.Text) < 3200001 Then
             TextBox2.Text = TextBox2.Text
-            freqend = TextBox2.Text
         End If
+        freqend = TextBox2.Text
 
         If IsNumeric(TextBox3.Text) = False Then
             MsgBox("The step input is invalid!", , "QUAVOVO ELECTRONICS CORP - SG01")

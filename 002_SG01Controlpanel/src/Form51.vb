@@ -67,7 +67,7 @@ Public Class Form51
         Dim flag As Integer
 
         ' Accepted start frequencies are 40000 to 3200000 kHz. Values outside that range are
-        ' clamped in the box.
+        ' clamped.
         If IsNumeric(TextBox1.Text) = False Then
             MsgBox("The frequency input is invalid!", , "QUAVOVO ELECTRONICS CORP - SG01")
             TextBox1.Text = freqstart
@@ -80,8 +80,8 @@ Public Class Form51
             TextBox1.Text = 40000
         ElseIf CInt(TextBox1.Text) > 39999 And CInt(TextBox1.Text) < 3200001 Then
             TextBox1.Text = Int(TextBox1.Text)
-            freqstart = CInt(TextBox1.Text)
         End If
+        freqstart = CInt(TextBox1.Text)
 
         If IsNumeric(TextBox2.Text) = False Then
             MsgBox("The frequency input is invalid!", , "QUAVOVO ELECTRONICS CORP - SG01")
@@ -95,8 +95,8 @@ Public Class Form51
             TextBox2.Text = 40000
         ElseIf CInt(TextBox2.Text) > 39999 And CInt(TextBox2.Text) < 3200001 Then
             TextBox2.Text = Int(TextBox2.Text)
-            freqend = CInt(TextBox2.Text)
         End If
+        freqend = CInt(TextBox2.Text)
 
         If IsNumeric(TextBox3.Text) = False Then
             MsgBox("The step input is invalid!", , "QUAVOVO ELECTRONICS CORP - SG01")
