@@ -4,6 +4,7 @@ set -euo pipefail
 cd "$(dirname "$0")/.."
 dotnet build SG01.sln
 bash stubs/build.sh
+packages=$(dotnet nuget locals global-packages --list | sed 's/^global-packages: *//')
 cd tests/bin/Debug/net48
 LD_LIBRARY_PATH="$(cd ../../../../stubs/bin && pwd)" xvfb-run -a mono \
-    "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" Tests.dll
+    "$packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" Tests.dll
