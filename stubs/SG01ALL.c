@@ -37,10 +37,16 @@ static int attached(void)
     return n;
 }
 
+/* Whether generator number dev is attached. */
+static int isattached(int dev)
+{
+    return dev >= 1 && dev <= attached();
+}
+
 /* Logs one call on generator dev and returns 0 when it is attached, else REFUSED. */
 static int logcall(int dev, const char *call, const char *format, ...)
 {
-    int ok = dev >= 1 && dev <= attached();
+    int ok = isattached(dev);
     const char *name = getenv("SG01_LOG");
     FILE *log = name && *name ? fopen(name, "a") : stderr;
     va_list args;
@@ -101,6 +107,6 @@ int write_pwr(int dev, double pwr)
 /* #204: stores the present frequency and level in the generator. */
 int Store_freq_pwr(int dev)
 {
-    int ok = dev >= 1 && dev <= attached();
+    int ok = isattached(dev);
     return logcall(dev, "Store_freq_pwr", "%d kHz %g dBm", ok ? freqs[dev] : 0, ok ? pwrs[dev] : 0.0);
 }
