@@ -63,6 +63,15 @@ Public Class PanelTests
                    End Sub)
     End Function
 
+    ''' <summary>
+    ''' Moves the form's scroll bar to value, as the user's drag does.
+    ''' </summary>
+    Private Shared Sub Scroll(form As Form, bar As String, value As Integer)
+        Dim scrollBar = Find(Of VScrollBar)(form, bar)
+        scrollBar.Value = value
+        Raise(scrollBar, "OnScroll", New ScrollEventArgs(ScrollEventType.ThumbPosition, value))
+    End Sub
+
     Private Shared Function Lines(slot As Integer, ParamArray calls() As String) As String()
         Return calls.Select(Function(c) $"device {slot + 1} {Serials(slot)} {c} ok").ToArray()
     End Function
@@ -281,9 +290,7 @@ Public Class PanelTests
                 Assert.Equal(invalid, Enter(sweep, "TextBox3", "5000", "frequencysweep"))
                 Assert.Equal(invalid, Enter(sweep, "TextBox3", "-100", "frequencysweep"))
                 Assert.Equal(invalid, Run(Sub()
-                                              Dim stepBar = Find(Of VScrollBar)(sweep, "VScrollBar3")
-                                              stepBar.Value = 2
-                                              Raise(stepBar, "OnScroll", New ScrollEventArgs(ScrollEventType.ThumbPosition, 2))
+                                              Scroll(sweep, "VScrollBar3", 2)
                                               Find(Of Button)(sweep, "RFpowersweep").PerformClick()
                                           End Sub))
                 Assert.Empty(Received())
@@ -297,11 +304,9 @@ Public Class PanelTests
                 Dim sweep = OpenSweep(slot, control)
                 Dim expected = Lines(slot, "write_pwr -5 dBm", "output_ONOFF on", "write_pwr -4 dBm", "write_pwr -3 dBm", "write_pwr -2 dBm")
                 Run(Sub()
-                        For Each bar In {("VScrollBar1", 10), ("VScrollBar2", 4), ("VScrollBar3", -2)}
-                            Dim scroll = Find(Of VScrollBar)(sweep, bar.Item1)
-                            scroll.Value = bar.Item2
-                            Raise(scroll, "OnScroll", New ScrollEventArgs(ScrollEventType.ThumbPosition, bar.Item2))
-                        Next
+                        Scroll(sweep, "VScrollBar1", 10)
+                        Scroll(sweep, "VScrollBar2", 4)
+                        Scroll(sweep, "VScrollBar3", -2)
                         Find(Of TextBox)(sweep, "TextBox5").Text = "1"
                         Assert.Equal({"-5", "-2", "1"}, {"TextBox8", "TextBox7", "TextBox6"}.Select(Function(n) Find(Of TextBox)(sweep, n).Text))
                         Find(Of Button)(sweep, "RFpowersweep").PerformClick()
