@@ -1,6 +1,6 @@
 Module Module1
 
-    Public Declare Unicode Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Long)
+    Public Declare Unicode Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
     ''' <summary>
     ''' Functions are bound by export ordinal, not by name, so these ordinals must match the
     ''' SG01ALL.dll that gets loaded.
