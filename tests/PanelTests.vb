@@ -242,7 +242,7 @@ Public Class PanelTests
     End Sub
 
     <Fact>
-    Public Sub StoreKeepsFrequencyAndLevelAndConfirms()
+    Public Sub StoreKeepsFrequencyAndLevelAndConfirmsOnlyWhatTheGeneratorKept()
         ForEachSlot(
             Sub(slot, control)
                 Enter(control, "TextBox1", "100000", "setfreq")
@@ -251,6 +251,10 @@ Public Class PanelTests
                 Assert.Equal({"Data of Frequency and Power Level" & vbCrLf & "have been stored in USB Signal Generator!"},
                              Run(Sub() Find(Of Button)(control, "STORE_BUTTON").PerformClick()))
                 Assert.Equal(Lines(slot, "Store_freq_pwr 100000 kHz -5 dBm"), Received())
+                Environment.SetEnvironmentVariable("SG01_DEVICES", "")
+                Assert.Equal({"Found Error! SG01 Control Panel Will be Closed !"},
+                             Run(Sub() Find(Of Button)(control, "STORE_BUTTON").PerformClick()))
+                Run(Sub() Assert.Null(Application.OpenForms("Form1")))
             End Sub)
     End Sub
 

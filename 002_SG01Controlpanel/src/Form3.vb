@@ -266,6 +266,10 @@ A:
 
     Private Sub STORE_BUTTON_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles STORE_BUTTON.Click
         proc = Store_freq_pwr(Form1.devicenumber(1))
+        If proc = 100 Then
+            myclose()
+            Exit Sub
+        End If
         ' Waits 100 ms after the store request before showing the confirmation.
         Sleep(100)
         MsgBox("Data of Frequency and Power Level" & vbNewLine & "have been stored in USB Signal Generator!", , "SG01 USB Signal Generator")

@@ -300,6 +300,10 @@ Public Class Form4
 
     Private Sub STORE_BUTTON_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles STORE_BUTTON.Click
         proc = Store_freq_pwr(Form1.devicenumber(2))
+        If proc = 100 Then
+            myclose()
+            Exit Sub
+        End If
         Sleep(100)
         MsgBox("Data of Frequency and Power Level" & vbNewLine & "have been stored in USB Signal Generator!", MsgBoxStyle.OkOnly, "SG01 USB Signal Generator")
     End Sub
