@@ -114,8 +114,11 @@ Public Class PanelTests
                         text.Text = "2400.5"
                         setfreq.PerformClick()
                         Assert.Equal({2400, 500}, sliders())
+                        text.Text = "2400000"
+                        setfreq.PerformClick()
+                        Assert.Equal("3200", text.Text)
                         unit.SelectedIndex = 2
-                        text.Text = "5"
+                        text.Text = "5000"
                         setfreq.PerformClick()
                         Assert.Equal("3.2", text.Text)
                         Assert.Equal({3199, 1000}, sliders())
@@ -124,8 +127,11 @@ Public Class PanelTests
                         setfreq.PerformClick()
                         Assert.Equal("40000", text.Text)
                         Assert.Equal({40, 0}, sliders())
+                        text.Text = "9999999999"
+                        setfreq.PerformClick()
+                        Assert.Equal("3200000", text.Text)
                     End Sub)
-                Assert.Equal(Lines(slot, "write_freq 100000 kHz", "write_freq 2400500 kHz", "write_freq 3200000 kHz", "write_freq 40000 kHz"), Received())
+                Assert.Equal(Lines(slot, "write_freq 100000 kHz", "write_freq 2400500 kHz", "write_freq 3200000 kHz", "write_freq 3200000 kHz", "write_freq 40000 kHz", "write_freq 3200000 kHz"), Received())
             End Sub)
     End Sub
 

@@ -77,7 +77,7 @@ Public Class Form2
 
             If ComboBox1.Text = "KHz" Then
                 ' freq is an Integer, so any fraction of a kHz is rounded when it is stored.
-                freq = TextBox1.Text
+                freq = Math.Min(CDbl(TextBox1.Text), 3200000)
 
                 ' 3199 * 1000 + 1000 = 3200000, the upper limit in kHz.
                 If freq >= 3200000 Then
@@ -96,7 +96,7 @@ Public Class Form2
                     TrackBar2.Value = Int(CInt(TextBox1.Text) - (TrackBar1.Value * 1000))
                 End If
             ElseIf ComboBox1.Text = "MHz" Then
-                freq = TextBox1.Text * 1000
+                freq = Math.Min(TextBox1.Text * 1000, 3200000)
                 If freq >= 3200000 Then
                     TextBox1.Text = 3200
                     TrackBar1.Value = 3199
@@ -113,7 +113,7 @@ Public Class Form2
                     TrackBar2.Value = Int(freq - (TrackBar1.Value * 1000))
                 End If
             ElseIf ComboBox1.Text = "GHz" Then
-                freq = TextBox1.Text * 1000000
+                freq = Math.Min(TextBox1.Text * 1000000, 3200000)
 
                 If freq >= 3200000 Then
                     TextBox1.Text = 3.2

@@ -66,7 +66,7 @@ Public Class Form3
             TextBox1.Text = freq
         Else
             If ComboBox1.Text = "KHz" Then
-                freq = TextBox1.Text
+                freq = Math.Min(CDbl(TextBox1.Text), 3200000)
                 If freq >= 3200000 Then
                     ' The top clamp uses TrackBar2 = 1000 because 3199 * 1000 + 1000 reaches the
                     ' 3200000 kHz limit.
@@ -87,7 +87,7 @@ Public Class Form3
             ElseIf ComboBox1.Text = "MHz" Then
                 ' MHz and GHz input is scaled to kHz; assigning the Double to the Integer freq
                 ' rounds away any fraction of a kHz.
-                freq = TextBox1.Text * 1000
+                freq = Math.Min(TextBox1.Text * 1000, 3200000)
                 If freq >= 3200000 Then
                     TextBox1.Text = 3200
                     TrackBar1.Value = 3199
@@ -104,7 +104,7 @@ Public Class Form3
                     TrackBar2.Value = Int(freq - TrackBar1.Value * 1000)
                 End If
             ElseIf ComboBox1.Text = "GHz" Then
-                freq = TextBox1.Text * 1000000
+                freq = Math.Min(TextBox1.Text * 1000000, 3200000)
                 If freq >= 3200000 Then
                     TextBox1.Text = 3.2
                     TrackBar1.Value = 3199

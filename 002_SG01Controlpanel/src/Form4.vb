@@ -75,7 +75,7 @@ Public Class Form4
         Else
 
             If ComboBox1.Text = "KHz" Then
-                freq = TextBox1.Text
+                freq = Math.Min(CDbl(TextBox1.Text), 3200000)
                 ' Limits are 40000 to 3200000 kHz. The top is reached with TrackBar1 at its
                 ' maximum of 3199 plus TrackBar2 at 1000.
                 If freq >= 3200000 Then
@@ -97,7 +97,7 @@ Public Class Form4
             ElseIf ComboBox1.Text = "MHz" Then
                 ' Input is converted to kHz before clamping. A fractional kHz part is rounded when
                 ' it is stored in the Integer freq.
-                freq = TextBox1.Text * 1000
+                freq = Math.Min(TextBox1.Text * 1000, 3200000)
                 If freq >= 3200000 Then
                     TextBox1.Text = 3200
                     TrackBar1.Value = 3199
@@ -117,7 +117,7 @@ Public Class Form4
             ElseIf ComboBox1.Text = "GHz" Then
                 ' For example 2.4 GHz becomes 2400000 kHz, which sets TrackBar1 to 2400 and
                 ' TrackBar2 to 0.
-                freq = TextBox1.Text * 1000000
+                freq = Math.Min(TextBox1.Text * 1000000, 3200000)
                 If freq >= 3200000 Then
                     TextBox1.Text = 3.2
                     TrackBar1.Value = 3199

@@ -111,7 +111,7 @@ Public Class Form5
             If Me.ComboBox1.Text = "KHz" Then
 
                 ' Assigning the text to the Integer freq rounds it to whole kHz.
-                freq = TextBox1.Text
+                freq = Math.Min(CDbl(TextBox1.Text), 3200000)
 
                 ' Clamps to 40000..3200000 kHz and moves both track bars to match, so the value
                 ' sent and the sliders agree.
@@ -133,7 +133,7 @@ Public Class Form5
                 End If
             ElseIf Me.ComboBox1.Text = "MHz" Then
 
-                freq = TextBox1.Text * 1000
+                freq = Math.Min(TextBox1.Text * 1000, 3200000)
 
                 If freq >= 3200000 Then
                     TextBox1.Text = 3200
@@ -155,7 +155,7 @@ Public Class Form5
 
             ElseIf Me.ComboBox1.Text = "GHz" Then
 
-                freq = TextBox1.Text * 1000000
+                freq = Math.Min(TextBox1.Text * 1000000, 3200000)
 
                 If freq >= 3200000 Then
                     TextBox1.Text = 3.2
