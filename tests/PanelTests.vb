@@ -136,11 +136,16 @@ Public Class PanelTests
     End Sub
 
     <Fact>
-    Public Sub InvalidFrequencyIsRefusedWithAMessage()
+    Public Sub InvalidFrequencyIsRefusedWithAMessageOrRestoredOnAUnitChange()
         ForEachSlot(
             Sub(slot, control)
                 Assert.Equal({"The frequency input is invalid!"}, Enter(control, "TextBox1", "4O MHz", "setfreq"))
                 Run(Sub() Assert.Equal("40000", Find(Of TextBox)(control, "TextBox1").Text))
+                Assert.Empty(Run(Sub()
+                                     Find(Of TextBox)(control, "TextBox1").Text = "4O MHz"
+                                     Find(Of ComboBox)(control, "ComboBox1").SelectedIndex = 1
+                                     Assert.Equal("40", Find(Of TextBox)(control, "TextBox1").Text)
+                                 End Sub))
                 Assert.Empty(Received())
             End Sub)
     End Sub
@@ -225,6 +230,9 @@ Public Class PanelTests
                         Find(Of CheckBox)(control, "CheckBox2").Checked = False
                         Assert.Equal({"dBm", "dBm"}, units())
                         Assert.Equal("10", text.Text)
+                        text.Text = "ten"
+                        Find(Of CheckBox)(control, "CheckBox2").Checked = True
+                        Assert.Equal("117", text.Text)
                     End Sub)
                 Assert.Empty(Received())
             End Sub)
@@ -323,6 +331,7 @@ Public Class PanelTests
                     End Sub)
                 Assert.Equal(expected, Received())
                 Run(Sub()
+                        Find(Of TextBox)(sweep, "TextBox8").Text = "-5 dBm"
                         Find(Of CheckBox)(sweep, "CheckBox2").Checked = True
                         Assert.Equal({"102", "105"}, {"TextBox8", "TextBox7"}.Select(Function(n) Find(Of TextBox)(sweep, n).Text))
                         Find(Of Button)(sweep, "RFpowersweep").PerformClick()

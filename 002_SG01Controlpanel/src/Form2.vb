@@ -233,6 +233,7 @@ Public Class Form2
     End Sub
 
     Private Sub CheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
+        If IsNumeric(TextBox2.Text) = False Then TextBox2.Text = If(pwrunit.Text = "dBm", pwr, pwr + 107)
         If pwrunit.Text = "dBm" Then
             pwrunit.Text = "dBuV"
             Label4.Text = "dBuV"
@@ -250,6 +251,11 @@ Public Class Form2
     End Sub
 
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
+        ' Text that is not a number is first put back to freq, which is in kHz.
+        If IsNumeric(TextBox1.Text) = False Then
+            TextBox1.Text = freq
+            Frequnit.Text = "KHz"
+        End If
         If ComboBox1.Text = "KHz" Then
             ' Frequnit records the unit the text is shown in now. It must be read before it is
             ' updated, or the conversion factor would be lost.

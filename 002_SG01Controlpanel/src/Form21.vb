@@ -35,6 +35,8 @@ Public Class Form21
     End Sub
 
     Private Sub CheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
+        If Not IsNumeric(TextBox8.Text) Then TextBox8.Text = levelstart + If(dbuv, 107, 0)
+        If Not IsNumeric(TextBox7.Text) Then TextBox7.Text = levelend + If(dbuv, 107, 0)
         ' The direction is chosen from Label8's text, not from CheckBox2.Checked, so the label
         ' strings here must match the ones set in each branch exactly.
         If Label8.Text = "Start point (dBm)" Then

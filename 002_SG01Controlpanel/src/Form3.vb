@@ -207,6 +207,7 @@ A:
     End Sub
 
     Private Sub CheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
+        If IsNumeric(TextBox2.Text) = False Then TextBox2.Text = If(pwrunit.Text = "dBm", pwr, pwr + 107)
         If pwrunit.Text = "dBm" Then
             pwrunit.Text = "dBuV"
             Label4.Text = "dBuV"
@@ -224,6 +225,11 @@ A:
     End Sub
 
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
+        ' Text that is not a number is first put back to freq, which is in kHz.
+        If IsNumeric(TextBox1.Text) = False Then
+            TextBox1.Text = freq
+            Frequnit.Text = "KHz"
+        End If
         If ComboBox1.Text = "KHz" Then
             ' Frequnit holds the unit TextBox1 is currently shown in, so the conversion goes from
             ' that unit to the newly chosen one before Frequnit is updated.

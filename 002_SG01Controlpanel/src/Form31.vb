@@ -46,6 +46,8 @@ Public Class Form31
     End Sub
 
     Private Sub CheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
+        If Not IsNumeric(TextBox8.Text) Then TextBox8.Text = levelstart + If(dbuv, 107, 0)
+        If Not IsNumeric(TextBox7.Text) Then TextBox7.Text = levelend + If(dbuv, 107, 0)
         ' The unit is read from the label text, not from CheckBox2.Checked, so these label strings
         ' must match exactly or the conversion runs the wrong way.
         If Label8.Text = "Start point (dBm)" Then

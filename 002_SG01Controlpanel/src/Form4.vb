@@ -238,10 +238,11 @@ Public Class Form4
     End Sub
 
     ''' <summary>
-    ''' Only the shown text is converted by 107; pwr stays in dBm. A non-numeric TextBox2 cannot be
-    ''' converted here.
+    ''' Only the shown text is converted by 107; pwr stays in dBm. A non-numeric TextBox2 is first
+    ''' put back to pwr in the shown unit.
     ''' </summary>
     Private Sub CheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
+        If Not (IsNumeric(TextBox2.Text)) Then TextBox2.Text = If(pwrunit.Text = "dBm", pwr, pwr + 107)
         If pwrunit.Text = "dBm" Then
             pwrunit.Text = "dBuV"
             Label4.Text = "dBuV"
@@ -258,6 +259,11 @@ Public Class Form4
     End Sub
 
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
+        ' Text that is not a number is first put back to freq, which is in kHz.
+        If Not (IsNumeric(TextBox1.Text)) Then
+            TextBox1.Text = freq
+            Frequnit.Text = "KHz"
+        End If
 
         ' Frequnit holds the unit TextBox1 is shown in now, and ComboBox1 holds the one wanted.
         ' Both must be updated together or the next conversion scales twice.

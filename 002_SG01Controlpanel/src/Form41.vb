@@ -32,6 +32,8 @@ Public Class Form41
     End Sub
 
     Private Sub CheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
+        If IsNumeric(TextBox8.Text) = False Then TextBox8.Text = levelstart + If(dbuv, 107, 0)
+        If IsNumeric(TextBox7.Text) = False Then TextBox7.Text = levelend + If(dbuv, 107, 0)
         'Control the RF Level unit
         If Label8.Text = "Start point (dBm)" Then
             Label8.Text = "Start point (dBuV)"

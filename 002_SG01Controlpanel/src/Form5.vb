@@ -283,6 +283,7 @@ Public Class Form5
     End Sub
 
     Private Sub CheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
+        If Not (IsNumeric(TextBox2.Text)) Then TextBox2.Text = If(pwrunit.Text = "dBm", pwr, pwr + 107)
         If pwrunit.Text = "dBm" Then
             pwrunit.Text = "dBuV"
             Label4.Text = "dBuV"
@@ -305,6 +306,11 @@ Public Class Form5
 
 
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
+        ' Text that is not a number is first put back to freq, which is in kHz.
+        If Not (IsNumeric(TextBox1.Text)) Then
+            TextBox1.Text = freq
+            Me.Frequnit.Text = "KHz"
+        End If
 
         ' Frequnit holds the unit TextBox1 is currently shown in. The text is converted from that
         ' unit to the new choice, then Frequnit is updated.

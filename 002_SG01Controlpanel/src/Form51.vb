@@ -46,6 +46,8 @@ Public Class Form51
     ''' level boxes by 107 (90 + 17), so -23 dBm becomes 84 dBuV and back.
     ''' </summary>
     Private Sub CheckBox2_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
+        If IsNumeric(TextBox8.Text) = False Then TextBox8.Text = levelstart + If(dbuv, 107, 0)
+        If IsNumeric(TextBox7.Text) = False Then TextBox7.Text = levelend + If(dbuv, 107, 0)
         If Label8.Text = "Start point (dBm)" Then
             Label8.Text = "Start point (dBuV)"
             Label7.Text = "End point (dBuV)"
