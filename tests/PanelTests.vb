@@ -300,13 +300,19 @@ Public Class PanelTests
     End Sub
 
     <Fact>
-    Public Sub SweepStepThatDoesNotFitTheSpanIsRefusedWithAMessage()
+    Public Sub SweepInputThatIsInvalidOrOutOfRangeIsRefusedWithAMessage()
         ForEachSlot(
             Sub(slot, control)
                 Dim sweep = OpenSweep(slot, control)
                 Dim invalid = {"The step input is invalid!"}
                 Assert.Equal(invalid, Enter(sweep, "TextBox3", "5000", "frequencysweep"))
                 Assert.Equal(invalid, Enter(sweep, "TextBox3", "-100", "frequencysweep"))
+                Assert.Equal(invalid, Enter(sweep, "TextBox3", "0", "frequencysweep"))
+                Assert.Equal({"The sweep delay should be more than 0 second!"}, Enter(sweep, "TextBox4", "-1", "frequencysweep"))
+                Dim level = {"The output level input is invalid!"}
+                Assert.Equal(level, Enter(sweep, "TextBox8", "-5 dBm", "RFpowersweep"))
+                Assert.Equal(level, Enter(sweep, "TextBox7", "-2 dBm", "RFpowersweep"))
+                Run(Sub() Assert.Equal({"-23", "10"}, {"TextBox8", "TextBox7"}.Select(Function(n) Find(Of TextBox)(sweep, n).Text)))
                 Assert.Equal(invalid, Run(Sub()
                                               Scroll(sweep, "VScrollBar3", 2)
                                               Find(Of Button)(sweep, "RFpowersweep").PerformClick()

@@ -100,7 +100,7 @@ Public Class Form21
             TextBox3.Text = freqstep
             Exit Sub
         Else
-            If CInt(TextBox2.Text) >= CInt(TextBox1.Text) And CInt(TextBox3.Text) >= 0 Then
+            If CInt(TextBox2.Text) >= CInt(TextBox1.Text) And CInt(TextBox3.Text) > 0 Then
                 TextBox3.Text = Int(TextBox3.Text)
                 freqstep = TextBox3.Text
             ElseIf CInt(TextBox2.Text) < CInt(TextBox1.Text) And CInt(TextBox3.Text) < 0 Then
@@ -119,6 +119,10 @@ Public Class Form21
             Exit Sub
         ElseIf CInt(TextBox4.Text) > 60000 Then
             MsgBox("The sweep delay should be equal to or less than 60 second!", MsgBoxStyle.OkOnly, "QUAVOVO ELECTRONICS CORP - SG01")
+            TextBox4.Text = delaytime
+            Exit Sub
+        ElseIf CInt(TextBox4.Text) < 0 Then
+            MsgBox("The sweep delay should be more than 0 second!", MsgBoxStyle.OkOnly, "QUAVOVO ELECTRONICS CORP - SG01")
             TextBox4.Text = delaytime
             Exit Sub
         Else
@@ -169,6 +173,16 @@ Public Class Form21
     Private Sub RFpowersweep_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RFpowersweep.Click
 
 
+        If Not IsNumeric(TextBox8.Text) Then
+            MsgBox("The output level input is invalid!", MsgBoxStyle.OkOnly, "QUAVOVO ELECTRONICS CORP - SG01")
+            TextBox8.Text = levelstart + If(dbuv, 107, 0)
+            Exit Sub
+        End If
+        If Not IsNumeric(TextBox7.Text) Then
+            MsgBox("The output level input is invalid!", MsgBoxStyle.OkOnly, "QUAVOVO ELECTRONICS CORP - SG01")
+            TextBox7.Text = levelend + If(dbuv, 107, 0)
+            Exit Sub
+        End If
         If Not IsNumeric(TextBox6.Text) Then
             MsgBox("The step input is invalid!", MsgBoxStyle.OkOnly, "QUAVOVO ELECTRONICS CORP - SG01")
             TextBox6.Text = levelstep

@@ -109,6 +109,10 @@ Public Class Form41
             MsgBox("The sweep delay should be equal to or less than 60 second!", , "QUAVOVO ELECTRONICS CORP - SG01")
             TextBox4.Text = delaytime
             Exit Sub
+        ElseIf CInt(TextBox4.Text) < 0 Then
+            MsgBox("The sweep delay should be more than 0 second!", , "QUAVOVO ELECTRONICS CORP - SG01")
+            TextBox4.Text = delaytime
+            Exit Sub
         Else
             TextBox4.Text = Int(TextBox4.Text)
             delaytime = TextBox4.Text
@@ -147,6 +151,16 @@ Public Class Form41
     Private Sub RFpowersweep_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RFpowersweep.Click
 
         'RF Level Sweep Limitation
+        If IsNumeric(TextBox8.Text) = False Then
+            MsgBox("The output level input is invalid!", , "QUAVOVO ELECTRONICS CORP - SG01")
+            TextBox8.Text = levelstart + If(dbuv, 107, 0)
+            Exit Sub
+        End If
+        If IsNumeric(TextBox7.Text) = False Then
+            MsgBox("The output level input is invalid!", , "QUAVOVO ELECTRONICS CORP - SG01")
+            TextBox7.Text = levelend + If(dbuv, 107, 0)
+            Exit Sub
+        End If
         If IsNumeric(TextBox6.Text) = False Then
             MsgBox("The step input is invalid!", , "QUAVOVO ELECTRONICS CORP - SG01")
             TextBox6.Text = levelstep

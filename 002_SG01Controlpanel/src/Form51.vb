@@ -113,9 +113,9 @@ Public Class Form51
             Exit Sub
         End If
 
-        ' The sign of the step must match the sweep direction: positive or zero going up, negative
-        ' going down.
-        If CInt(TextBox2.Text) >= CInt(TextBox1.Text) And CInt(TextBox3.Text) >= 0 Then
+        ' The sign of the step must match the sweep direction: positive going up, negative going
+        ' down.
+        If CInt(TextBox2.Text) >= CInt(TextBox1.Text) And CInt(TextBox3.Text) > 0 Then
             TextBox3.Text = Int(TextBox3.Text)
             freqstep = CInt(TextBox3.Text)
         ElseIf CInt(TextBox2.Text) < CInt(TextBox1.Text) And CInt(TextBox3.Text) < 0 Then
@@ -136,6 +136,10 @@ Public Class Form51
 
         If CInt(TextBox4.Text) > 60000 Then
             MsgBox("The sweep delay should be equal to or less than 60 second!", , "QUAVOVO ELECTRONICS CORP - SG01")
+            TextBox4.Text = delaytime
+            Exit Sub
+        ElseIf CInt(TextBox4.Text) < 0 Then
+            MsgBox("The sweep delay should be more than 0 second!", , "QUAVOVO ELECTRONICS CORP - SG01")
             TextBox4.Text = delaytime
             Exit Sub
         Else
@@ -185,6 +189,16 @@ Public Class Form51
         Dim cont As Integer
         Dim flag As Integer
 
+        If IsNumeric(TextBox8.Text) = False Then
+            MsgBox("The output level input is invalid!", , "QUAVOVO ELECTRONICS CORP - SG01")
+            TextBox8.Text = levelstart + If(dbuv, 107, 0)
+            Exit Sub
+        End If
+        If IsNumeric(TextBox7.Text) = False Then
+            MsgBox("The output level input is invalid!", , "QUAVOVO ELECTRONICS CORP - SG01")
+            TextBox7.Text = levelend + If(dbuv, 107, 0)
+            Exit Sub
+        End If
         If IsNumeric(TextBox6.Text) = False Then
             MsgBox("The step input is invalid!", , "QUAVOVO ELECTRONICS CORP - SG01")
             TextBox6.Text = levelstep
