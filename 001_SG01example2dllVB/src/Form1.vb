@@ -31,7 +31,7 @@ Public Class Form1
         '1/ write freq
         ret = write_freq(devicenumber, Freq)
         ' Each call is treated as successful only when it returns 0. Any other value shows a
-        ' message and jumps to CloseForm, skipping every later step, including switching RF off.
+        ' message and jumps past every later step, to RFOff once RF is on, else to CloseForm.
         If ret <> 0 Then
             MsgBox(" Something Error!")
             GoTo CloseForm
@@ -68,12 +68,12 @@ Public Class Form1
         ret = write_freq(devicenumber, Freq)
         If ret <> 0 Then
             MsgBox(" Something Error!")
-            GoTo CloseForm
+            GoTo RFOff
         End If
         ret = write_pwr(devicenumber, Pwr)
         If ret <> 0 Then
             MsgBox(" Something Error!")
-            GoTo CloseForm
+            GoTo RFOff
         End If
 
         '=============================================================================
@@ -92,12 +92,12 @@ Public Class Form1
         ret = write_freq(devicenumber, Freq)
         If ret <> 0 Then
             MsgBox(" Something Error!")
-            GoTo CloseForm
+            GoTo RFOff
         End If
         ret = write_pwr(devicenumber, Pwr)
         If ret <> 0 Then
             MsgBox(" Something Error!")
-            GoTo CloseForm
+            GoTo RFOff
         End If
 
         '=============================================================================
@@ -107,6 +107,7 @@ Public Class Form1
 
         'step G
         '10/ switch off RF
+RFOff:
         output = False
         ret = output_ONOFF(devicenumber, output)
         If ret <> 0 Then
