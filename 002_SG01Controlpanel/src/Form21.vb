@@ -131,8 +131,8 @@ Public Class Form21
         End If
 
         Dim i As Integer
-        Dim maxstep As Integer
-        maxstep = Math.Abs(Int((freqend - freqstart) / freqstep)) + 1
+        Dim pointcount As Integer
+        pointcount = Math.Abs(Int((freqend - freqstart) / freqstep)) + 1
 
         proc = writefreq(Form1.devicenumber(0), freqstart)
         If proc = 100 Then
@@ -148,8 +148,8 @@ Public Class Form21
 
         ' This sweep runs on the UI thread, so the form does not repaint or respond until every
         ' step and its Sleep have finished. Example: 40000 to 41000 kHz in 100 kHz steps gives
-        ' maxstep 11; the start is written above and this loop writes the other 10.
-        For i = 1 To maxstep - 1
+        ' pointcount 11; the start is written above and this loop writes the other 10.
+        For i = 1 To pointcount - 1
             proc = writefreq(Form1.devicenumber(0), freqstart + i * freqstep)
             If proc = 100 Then
                 myclose()
@@ -226,8 +226,8 @@ Public Class Form21
         levelend = TextBox7.Text - If(dbuv, 107, 0)
 
         Dim i As Integer
-        Dim maxstep As Integer
-        maxstep = Math.Abs(Int((levelend - levelstart) / levelstep)) + 1
+        Dim pointcount As Integer
+        pointcount = Math.Abs(Int((levelend - levelstart) / levelstep)) + 1
 
         proc = writepwr(Form1.devicenumber(0), levelstart)
         If proc = 100 Then
@@ -239,7 +239,7 @@ Public Class Form21
         End If
         Sleep(delaytime)
 
-        For i = 1 To maxstep - 1
+        For i = 1 To pointcount - 1
             proc = writepwr(Form1.devicenumber(0), levelstart + i * levelstep)
             If proc = 100 Then
                 myclose()

@@ -138,14 +138,14 @@ Public Class Form31
         Dim i As Integer
         ' This counts the start point plus the whole steps. From 40000 to 41000 with a step of
         ' 100, that gives 11 points.
-        Dim maxrecord As Integer = Math.Abs(Int((freqend - freqstart) / freqstep)) + 1
+        Dim pointcount As Integer = Math.Abs(Int((freqend - freqstart) / freqstep)) + 1
         proc = writefreq(Form1.devicenumber(1), freqstart)
         If proc = 100 Then myclose()
         proc = outputONOFF(Form1.devicenumber(1), True)
         If proc = 100 Then myclose()
         Sleep(delaytime)
         ' The start point has already been written, so the loop writes only the points after it.
-        For i = 1 To maxrecord - 1
+        For i = 1 To pointcount - 1
             proc = writefreq(Form1.devicenumber(1), freqstart + i * freqstep)
             If proc = 100 Then myclose()
             Sleep(delaytime)
@@ -212,13 +212,13 @@ Public Class Form31
             levelend = TextBox7.Text - If(dbuv, 107, 0)
         End If
         Dim i As Integer
-        Dim maxrecord As Integer = Math.Abs(Int((levelend - levelstart) / levelstep)) + 1
+        Dim pointcount As Integer = Math.Abs(Int((levelend - levelstart) / levelstep)) + 1
         proc = writepwr(Form1.devicenumber(1), levelstart)
         If proc = 100 Then myclose()
         proc = outputONOFF(Form1.devicenumber(1), True)
         If proc = 100 Then myclose()
         Sleep(delaytime)
-        For i = 1 To maxrecord - 1
+        For i = 1 To pointcount - 1
             proc = writepwr(Form1.devicenumber(1), levelstart + i * levelstep)
             If proc = 100 Then myclose()
             Sleep(delaytime)

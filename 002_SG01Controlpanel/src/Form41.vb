@@ -119,10 +119,10 @@ Public Class Form41
         End If
 
         Dim i As Integer
-        Dim stepcount As Integer
+        Dim pointcount As Integer
         ' This counts the points on the step grid, for example 40000 to 41000 by 100 gives 11. The
         ' fraction is dropped, so 40000 to 40250 by 100 gives 3 points.
-        stepcount = Math.Abs(Int((freqend - freqstart) / freqstep)) + 1
+        pointcount = Math.Abs(Int((freqend - freqstart) / freqstep)) + 1
 
         ' The start value is written before the output is switched on, so the first output is at
         ' the start point.
@@ -133,7 +133,7 @@ Public Class Form41
         If proc = 100 Then myclose()
         Sleep(delaytime)
         ' The loop starts at 1 because the start point was already written.
-        For i = 1 To stepcount - 1
+        For i = 1 To pointcount - 1
 
             proc = writefreq(Form1.devicenumber(2), freqstart + i * freqstep)
             If proc = 100 Then myclose()
@@ -200,18 +200,18 @@ Public Class Form41
         End If
 
         Dim i As Integer
-        Dim stepcount As Integer
+        Dim pointcount As Integer
 
         levelstart = TextBox8.Text - If(dbuv, 107, 0)
         levelend = TextBox7.Text - If(dbuv, 107, 0)
-        stepcount = Math.Abs(Int((levelend - levelstart) / levelstep)) + 1
+        pointcount = Math.Abs(Int((levelend - levelstart) / levelstep)) + 1
 
         proc = writepwr(Form1.devicenumber(2), levelstart)
         If proc = 100 Then myclose()
         proc = outputONOFF(Form1.devicenumber(2), True)
         If proc = 100 Then myclose()
         Sleep(delaytime)
-        For i = 1 To stepcount - 1
+        For i = 1 To pointcount - 1
             proc = writepwr(Form1.devicenumber(2), levelstart + i * levelstep)
             If proc = 100 Then myclose()
             Sleep(delaytime)

@@ -65,8 +65,8 @@ Public Class Form51
 
     Private Sub frequencysweep_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles frequencysweep.Click
 
-        Dim cont As Integer
-        Dim flag As Integer
+        Dim pointcount As Integer
+        Dim i As Integer
 
         ' Accepted start frequencies are 40000 to 3200000 kHz. Values outside that range are
         ' clamped.
@@ -147,9 +147,9 @@ Public Class Form51
             delaytime = CInt(TextBox4.Text)
         End If
 
-        ' cont counts the points on the step grid. For 40000 to 41000 with a step of 100, that is
-        ' 1000 / 100 + 1 = 11.
-        cont = Math.Abs(Int((freqend - freqstart) / freqstep)) + 1
+        ' pointcount is the number of points on the step grid. For 40000 to 41000 with a step of
+        ' 100, that is 1000 / 100 + 1 = 11.
+        pointcount = Math.Abs(Int((freqend - freqstart) / freqstep)) + 1
 
         ' The start frequency is written before the output is switched on, so the output comes on
         ' at the start point.
@@ -164,8 +164,8 @@ Public Class Form51
         End If
         Sleep(delaytime)
 
-        For flag = 1 To cont - 1
-            proc = writefreq(Form1.devicenumber(3), freqstart + flag * freqstep)
+        For i = 1 To pointcount - 1
+            proc = writefreq(Form1.devicenumber(3), freqstart + i * freqstep)
             If proc = 100 Then
                 myclose()
             End If
@@ -186,8 +186,8 @@ Public Class Form51
 
     Private Sub RFpowersweep_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RFpowersweep.Click
 
-        Dim cont As Integer
-        Dim flag As Integer
+        Dim pointcount As Integer
+        Dim i As Integer
 
         If IsNumeric(TextBox8.Text) = False Then
             MsgBox("The output level input is invalid!", , "QUAVOVO ELECTRONICS CORP - SG01")
@@ -247,7 +247,7 @@ Public Class Form51
         levelstart = CDbl(TextBox8.Text) - If(dbuv, 107, 0)
         levelend = CDbl(TextBox7.Text) - If(dbuv, 107, 0)
 
-        cont = Math.Abs(Int((levelend - levelstart) / levelstep)) + 1
+        pointcount = Math.Abs(Int((levelend - levelstart) / levelstep)) + 1
 
         proc = writepwr(Form1.devicenumber(3), levelstart)
         If proc = 100 Then
@@ -259,8 +259,8 @@ Public Class Form51
         End If
         Sleep(delaytime)
 
-        For flag = 1 To cont - 1
-            proc = writepwr(Form1.devicenumber(3), levelstart + flag * levelstep)
+        For i = 1 To pointcount - 1
+            proc = writepwr(Form1.devicenumber(3), levelstart + i * levelstep)
             If proc = 100 Then
                 myclose()
             End If
