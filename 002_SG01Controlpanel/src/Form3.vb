@@ -169,7 +169,7 @@ Public Class Form3
                     Else : TextBox2.Text = pwr
                         MsgBox("Output Level Step is 0.5dB!")
                         ' Jumps past writepwr so an off-grid level is never sent to the device.
-                        GoTo A
+                        GoTo SkipWrite
                     End If
                 End If
             ElseIf pwrunit.Text = "dBuV" Then
@@ -192,7 +192,7 @@ Public Class Form3
                         pwr = CDbl(TextBox2.Text) - 107
                     Else : TextBox2.Text = pwr + 107
                         MsgBox("Output Level Step is 0.5dB!")
-                        GoTo A
+                        GoTo SkipWrite
                     End If
 
 
@@ -203,7 +203,7 @@ Public Class Form3
                 myclose()
             End If
         End If
-A:
+SkipWrite:
     End Sub
 
     Private Sub CheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
