@@ -165,7 +165,7 @@ Public Class Form3
                     If ((TextBox2.Text * 10) Mod 5) = 0 Then
                         TextBox2.Text = TextBox2.Text
                         TrackBar3.Value = Int(TextBox2.Text * 2)
-                        pwr = CDbl(TextBox2.Text)
+                        pwr = TextBox2.Text
                     Else : TextBox2.Text = pwr
                         MsgBox("Output Level Step is 0.5dB!")
                         ' Jumps past writepwr so an off-grid level is never sent to the device.
@@ -189,7 +189,7 @@ Public Class Form3
                         TrackBar3.Value = Int((TextBox2.Text - 107) * 2)
                         ' The device is always written in dBm, so the shown dBuV value is
                         ' converted back by subtracting 107.
-                        pwr = CDbl(TextBox2.Text) - 107
+                        pwr = TextBox2.Text - 107
                     Else : TextBox2.Text = pwr + 107
                         MsgBox("Output Level Step is 0.5dB!")
                         GoTo SkipWrite
@@ -213,10 +213,10 @@ SkipWrite:
             Label4.Text = "dBuV"
             ' Only the shown text is converted; pwr and TrackBar3 stay in dBm, so no device write
             ' is needed.
-            TextBox2.Text = CDbl(TextBox2.Text) + 90 + 17
+            TextBox2.Text = TextBox2.Text + 90 + 17
         Else : pwrunit.Text = "dBm"
             Label4.Text = "dBm"
-            TextBox2.Text = CDbl(TextBox2.Text) - 90 - 17
+            TextBox2.Text = TextBox2.Text - 90 - 17
         End If
     End Sub
 

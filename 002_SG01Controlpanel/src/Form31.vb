@@ -55,14 +55,14 @@ Public Class Form31
             Label7.Text = "End point (dBuV)"
             ' Adds the fixed 107 dB offset from dBm to dBuV (90 + 17), the same offset the scroll
             ' handlers use. For example, -23 dBm shows as 84 dBuV.
-            TextBox8.Text = CDbl(TextBox8.Text) + 90 + 17
-            TextBox7.Text = CDbl(TextBox7.Text) + 90 + 17
+            TextBox8.Text = TextBox8.Text + 90 + 17
+            TextBox7.Text = TextBox7.Text + 90 + 17
             dbuv = True
         Else
             Label8.Text = "Start point (dBm)"
             Label7.Text = "End point (dBm)"
-            TextBox8.Text = CDbl(TextBox8.Text) - 90 - 17
-            TextBox7.Text = CDbl(TextBox7.Text) - 90 - 17
+            TextBox8.Text = TextBox8.Text - 90 - 17
+            TextBox7.Text = TextBox7.Text - 90 - 17
             dbuv = False
         End If
     End Sub

@@ -83,7 +83,7 @@ Public Class Form51
         ElseIf CInt(TextBox1.Text) > 39999 And CInt(TextBox1.Text) < 3200001 Then
             TextBox1.Text = Int(TextBox1.Text)
         End If
-        freqstart = CInt(TextBox1.Text)
+        freqstart = TextBox1.Text
 
         If IsNumeric(TextBox2.Text) = False Then
             MsgBox("The frequency input is invalid!", , "QUAVOVO ELECTRONICS CORP - SG01")
@@ -98,7 +98,7 @@ Public Class Form51
         ElseIf CInt(TextBox2.Text) > 39999 And CInt(TextBox2.Text) < 3200001 Then
             TextBox2.Text = Int(TextBox2.Text)
         End If
-        freqend = CInt(TextBox2.Text)
+        freqend = TextBox2.Text
 
         If IsNumeric(TextBox3.Text) = False Then
             MsgBox("The step input is invalid!", , "QUAVOVO ELECTRONICS CORP - SG01")
@@ -117,10 +117,10 @@ Public Class Form51
         ' down.
         If CInt(TextBox2.Text) >= CInt(TextBox1.Text) And CInt(TextBox3.Text) > 0 Then
             TextBox3.Text = Int(TextBox3.Text)
-            freqstep = CInt(TextBox3.Text)
+            freqstep = TextBox3.Text
         ElseIf CInt(TextBox2.Text) < CInt(TextBox1.Text) And CInt(TextBox3.Text) < 0 Then
             TextBox3.Text = Int(TextBox3.Text)
-            freqstep = CInt(TextBox3.Text)
+            freqstep = TextBox3.Text
         Else
             MsgBox("The step input is invalid!", , "QUAVOVO ELECTRONICS CORP - SG01")
             TextBox3.Text = freqstep
@@ -144,7 +144,7 @@ Public Class Form51
             Exit Sub
         Else
             TextBox4.Text = Int(TextBox4.Text)
-            delaytime = CInt(TextBox4.Text)
+            delaytime = TextBox4.Text
         End If
 
         ' pointcount is the number of points on the step grid. For 40000 to 41000 with a step of
@@ -214,10 +214,10 @@ Public Class Form51
         ' The level test is strict, so a start equal to the end, or a zero step, is rejected.
         If CDbl(TextBox7.Text) > CDbl(TextBox8.Text) And CDbl(TextBox6.Text) > 0 Then
             TextBox6.Text = CDbl(TextBox6.Text)
-            levelstep = CDbl(TextBox6.Text)
+            levelstep = TextBox6.Text
         ElseIf CDbl(TextBox7.Text) < CDbl(TextBox8.Text) And CDbl(TextBox6.Text) < 0 Then
             TextBox6.Text = CDbl(TextBox6.Text)
-            levelstep = CDbl(TextBox6.Text)
+            levelstep = TextBox6.Text
         Else
             MsgBox("The step input is invalid!", , "QUAVOVO ELECTRONICS CORP - SG01")
             TextBox6.Text = levelstep
@@ -240,12 +240,12 @@ Public Class Form51
             Exit Sub
         Else
             TextBox5.Text = Int(TextBox5.Text)
-            delaytime = CInt(TextBox5.Text)
+            delaytime = TextBox5.Text
         End If
 
         ' The sweep reads the levels from the boxes, back in dBm when they show dBuV.
-        levelstart = CDbl(TextBox8.Text) - If(dbuv, 107, 0)
-        levelend = CDbl(TextBox7.Text) - If(dbuv, 107, 0)
+        levelstart = TextBox8.Text - If(dbuv, 107, 0)
+        levelend = TextBox7.Text - If(dbuv, 107, 0)
 
         pointcount = Math.Abs(Int((levelend - levelstart) / levelstep)) + 1
 
