@@ -87,12 +87,12 @@ Public Class Form2
                     freq = 3200000
                 ElseIf freq < 40000 Then
                     TextBox1.Text = 40000
-                    TrackBar1.Value = (Int(CInt(TextBox1.Text) / 1000))
+                    TrackBar1.Value = Int(CInt(TextBox1.Text) / 1000)
                     TrackBar2.Value = Int(CInt(TextBox1.Text) - (TrackBar1.Value * 1000))
                     freq = 40000
                 ElseIf freq > 39999 And CInt(TextBox1.Text) < 3200001 Then
                     TextBox1.Text = freq
-                    TrackBar1.Value = (Int(CInt(TextBox1.Text) / 1000))
+                    TrackBar1.Value = Int(CInt(TextBox1.Text) / 1000)
                     TrackBar2.Value = Int(CInt(TextBox1.Text) - (TrackBar1.Value * 1000))
                 End If
             ElseIf ComboBox1.Text = "MHz" Then
@@ -105,11 +105,11 @@ Public Class Form2
                 ElseIf freq < 40000 Then
                     TextBox1.Text = 40
                     freq = 40000
-                    TrackBar1.Value = (Int(freq / 1000))
+                    TrackBar1.Value = Int(freq / 1000)
                     TrackBar2.Value = Int(freq - (TrackBar1.Value * 1000))
                 ElseIf freq > 39999 And freq < 3200001 Then
                     TextBox1.Text = freq / 1000
-                    TrackBar1.Value = (Int(freq / 1000))
+                    TrackBar1.Value = Int(freq / 1000)
                     TrackBar2.Value = Int(freq - (TrackBar1.Value * 1000))
                 End If
             ElseIf ComboBox1.Text = "GHz" Then
@@ -123,11 +123,11 @@ Public Class Form2
                 ElseIf freq < 40000 Then
                     TextBox1.Text = 0.04
                     freq = 40000
-                    TrackBar1.Value = (Int(freq / 1000))
+                    TrackBar1.Value = Int(freq / 1000)
                     TrackBar2.Value = Int(freq - (TrackBar1.Value * 1000))
                 ElseIf freq > 39999 And freq < 3200001 Then
                     TextBox1.Text = freq / 1000 / 1000
-                    TrackBar1.Value = (Int(freq / 1000))
+                    TrackBar1.Value = Int(freq / 1000)
                     TrackBar2.Value = Int(freq - (TrackBar1.Value * 1000))
 
                 End If
@@ -181,7 +181,7 @@ Public Class Form2
                     ' accepted. 3.2 gives 32 Mod 5 = 2 and is refused.
                     If TextBox2.Text * 10 Mod 5 = 0 Then
                         TextBox2.Text = TextBox2.Text
-                        TrackBar3.Value = (Int(TextBox2.Text * 2))
+                        TrackBar3.Value = Int(TextBox2.Text * 2)
                         pwr = TextBox2.Text
                     Else
                         ' A refused step restores the last accepted level and returns without
@@ -212,7 +212,7 @@ Public Class Form2
                         TextBox2.Text = TextBox2.Text
                         ' The entered dBuV value is converted back to dBm before it sets the
                         ' slider and pwr. For example, 100 dBuV gives -7 dBm and slider -14.
-                        TrackBar3.Value = (Int((TextBox2.Text - 107) * 2))
+                        TrackBar3.Value = Int((TextBox2.Text - 107) * 2)
                         pwr = TextBox2.Text - 107
                     Else
                         TextBox2.Text = pwr + 107

@@ -33,9 +33,9 @@ Public Class Form31
         TextBox5.Text = 10
 
         levelstep = 1
-        TextBox6.Text = (1)
+        TextBox6.Text = 1
         levelend = 10
-        TextBox7.Text = (10)
+        TextBox7.Text = 10
         levelstart = -23
         TextBox8.Text = -23
 
@@ -74,9 +74,9 @@ Public Class Form31
             Exit Sub
         Else
             If CInt(TextBox1.Text) >= 3200000 Then
-                TextBox1.Text = (3200000)
+                TextBox1.Text = 3200000
             ElseIf CInt(TextBox1.Text) < 40000 Then
-                TextBox1.Text = (40000)
+                TextBox1.Text = 40000
             ElseIf CInt(TextBox1.Text) > 39999 And CInt(TextBox1.Text) < 3200001 Then
                 TextBox1.Text = Int(TextBox1.Text)
             End If
@@ -88,9 +88,9 @@ Public Class Form31
             Exit Sub
         Else
             If CInt(TextBox2.Text) >= 3200000 Then
-                TextBox2.Text = (3200000)
+                TextBox2.Text = 3200000
             ElseIf CInt(TextBox2.Text) < 40000 Then
-                TextBox2.Text = (40000)
+                TextBox2.Text = 40000
             ElseIf CInt(TextBox2.Text) > 39999 And CInt(TextBox2.Text) < 3200001 Then
                 TextBox2.Text = Int(TextBox2.Text)
             End If
@@ -108,10 +108,10 @@ Public Class Form31
             ' The step's sign must follow the direction of the sweep: positive going up, negative
             ' going down.
             If CInt(TextBox2.Text) >= CInt(TextBox1.Text) And CInt(TextBox3.Text) > 0 Then
-                TextBox3.Text = (Int(TextBox3.Text))
+                TextBox3.Text = Int(TextBox3.Text)
                 freqstep = TextBox3.Text
             ElseIf CInt(TextBox2.Text) < CInt(TextBox1.Text) And CInt(TextBox3.Text) < 0 Then
-                TextBox3.Text = (Int(TextBox3.Text))
+                TextBox3.Text = Int(TextBox3.Text)
                 freqstep = TextBox3.Text
             Else
                 MsgBox("The step input is invalid!", MsgBoxStyle.OkOnly, "QUAVOVO ELECTRONICS CORP - SG01")
@@ -132,7 +132,7 @@ Public Class Form31
             TextBox4.Text = delaytime
             Exit Sub
         Else
-            TextBox4.Text = (Int(TextBox4.Text))
+            TextBox4.Text = Int(TextBox4.Text)
             delaytime = TextBox4.Text
         End If
         Dim i As Integer
@@ -206,7 +206,7 @@ Public Class Form31
             TextBox5.Text = delaytime
             Exit Sub
         Else
-            TextBox5.Text = (Int(TextBox5.Text))
+            TextBox5.Text = Int(TextBox5.Text)
             delaytime = TextBox5.Text
             levelstart = TextBox8.Text - If(dbuv, 107, 0)
             levelend = TextBox7.Text - If(dbuv, 107, 0)

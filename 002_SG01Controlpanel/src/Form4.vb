@@ -31,7 +31,7 @@ Public Class Form4
         If ComboBox1.Text = "KHz" Then
             TextBox1.Text = freq
         ElseIf ComboBox1.Text = "MHz" Then
-            TextBox1.Text = freq / (1000)
+            TextBox1.Text = freq / 1000
         ElseIf ComboBox1.Text = "GHz" Then
             TextBox1.Text = freq / 1000 / 1000
         End If
@@ -44,7 +44,7 @@ Public Class Form4
         If ComboBox1.Text = "KHz" Then
             TextBox1.Text = freq
         ElseIf ComboBox1.Text = "MHz" Then
-            TextBox1.Text = freq / (1000)
+            TextBox1.Text = freq / 1000
         ElseIf ComboBox1.Text = "GHz" Then
             TextBox1.Text = freq / 1000 / 1000
         End If

@@ -224,7 +224,7 @@ Public Class Form5
                     TextBox2.Text = -23
                     TrackBar3.Value = -46
 
-                ElseIf TextBox2.Text >= (-23) And TextBox2.Text < 10 Then
+                ElseIf TextBox2.Text >= -23 And TextBox2.Text < 10 Then
 
 
                     ' The level must be a multiple of 0.5 dB, e.g. 3.5 gives 35 Mod 5 = 0 and is
@@ -250,11 +250,11 @@ Public Class Form5
                     pwr = 10
                     TextBox2.Text = 117
                     TrackBar3.Value = 20
-                ElseIf TextBox2.Text < (84) Then
+                ElseIf TextBox2.Text < 84 Then
                     pwr = -23
                     TextBox2.Text = 84
                     TrackBar3.Value = -46
-                ElseIf TextBox2.Text >= (84) And TextBox2.Text < 117 Then
+                ElseIf TextBox2.Text >= 84 And TextBox2.Text < 117 Then
                     If ((TextBox2.Text * 10) Mod 5) = 0 Then
                         TextBox2.Text = TextBox2.Text
                         ' Converts back to dBm half-steps, e.g. 100 dBuV is -7 dBm and a track bar
