@@ -3,7 +3,7 @@ Module SG01VB32
     ''' Each function is bound by ordinal, "#200" to "#203", from this fixed path, so the DLL must
     ''' be installed there.
     ''' </summary>
-    Public Declare Function GetDeviceNumber Lib "C:\Program Files\TelbeLix\SG01\SG01API\SG01ALL.dll" Alias "#200" (ByVal serualnumber As String) As Integer
+    Public Declare Function GetDeviceNumber Lib "C:\Program Files\TelbeLix\SG01\SG01API\SG01ALL.dll" Alias "#200" (ByVal serialnumber As String) As Integer
     Public Declare Function output_ONOFF Lib "C:\Program Files\TelbeLix\SG01\SG01API\SG01ALL.dll" Alias "#201" (ByVal devicenumber As Integer, ByVal ONOFF As Boolean) As Integer
     ''' <summary>
     ''' Long is 64-bit in VB, so the caller's Integer frequency is widened when passed.
